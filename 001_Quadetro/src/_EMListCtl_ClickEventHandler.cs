@@ -1,0 +1,11 @@
+using System.Runtime.InteropServices;
+using stdole;
+
+namespace Quadetro
+{
+    /// <summary>
+    /// Handler for the stock Click event; hidden from COM.
+    /// </summary>
+    [ComVisible(false)]
+    public delegate void _EMListCtl_ClickEventHandler();
+}
