@@ -103,6 +103,69 @@ namespace Quadetro
         public virtual extern bool get_Selected(int Index);
         [DispId(0x30), SpecialName, MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void set_Selected(int Index, [In] bool pVal);
+        [DispId(18), SpecialName, MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern string get_List(int Index);
+        [DispId(18), SpecialName, MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void set_List(int Index, [In, MarshalAs(UnmanagedType.BStr)] string pVal);
+        [DispId(-501), ComAliasName("stdole.OLE_COLOR")] public virtual extern uint BackColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-512), ComAliasName("stdole.IFontDisp")] public virtual extern IFontDisp Font { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-513), ComAliasName("stdole.OLE_COLOR")] public virtual extern uint ForeColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-514)] public virtual extern bool Enabled { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-515)] public virtual extern int hWnd { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(-516)] public virtual extern bool TabStop { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-518)] public virtual extern string Caption { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(-521)] public virtual extern MousePointer MousePointer { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(1)] public virtual extern BorderEffects ListBorderEffect { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(2)] public virtual extern BorderEffects CaptionBorderEffect { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(3)] public virtual extern BorderEffects HeadingsBorderEffect { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(4)] public virtual extern string ColDelimiter { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(7), ComAliasName("stdole.OLE_COLOR")] public virtual extern uint ThreedShadowColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(8), ComAliasName("stdole.OLE_COLOR")] public virtual extern uint ThreedDarkShadowColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(9), ComAliasName("stdole.OLE_COLOR")] public virtual extern uint ThreedHiliteColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(10), ComAliasName("stdole.OLE_COLOR")] public virtual extern uint ThreedFaceColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(13)] public virtual extern string Version { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(15)] public virtual extern int ListCount { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(19)] public virtual extern Alignment CaptionAlignment { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(20)] public virtual extern int ListIndex { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(21)] public virtual extern short ColumnIndex { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(22)] public virtual extern int TopIndex { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(23)] public virtual extern object Columns { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(26)] public virtual extern int InternalListCount { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(27)] public virtual extern MultiSelectModes MultiSelect { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(28), ComAliasName("stdole.OLE_COLOR")] public virtual extern uint HiliteColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(29), ComAliasName("stdole.OLE_COLOR")] public virtual extern uint HiliteTextColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(34)] public virtual extern bool Sorted { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(35)] public virtual extern string SortOrder { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(36)] public virtual extern bool MouseOverHeading { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(37)] public virtual extern bool MouseOverCaption { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(38)] public virtual extern bool MouseOverList { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(40)] public virtual extern DividerEffects VertDividers { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(41)] public virtual extern DividerEffects HorzDividers { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(42), ComAliasName("stdole.OLE_COLOR")] public virtual extern uint VertDivForeColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(43), ComAliasName("stdole.OLE_COLOR")] public virtual extern uint HorzDivForeColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(44)] public virtual extern object CaptionPaintObject { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(46)] public virtual extern bool ColRowOrder { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(51)] public virtual extern int NewIndex { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(52)] public virtual extern ScrollbarEnables Scrollbars { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(53)] public virtual extern string LicenseKey { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_Click(_EMListCtl_ClickEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_Click(_EMListCtl_ClickEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_MouseMove(_EMListCtl_MouseMoveEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_MouseMove(_EMListCtl_MouseMoveEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_MouseDown(_EMListCtl_MouseDownEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_MouseDown(_EMListCtl_MouseDownEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_MouseUp(_EMListCtl_MouseUpEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_MouseUp(_EMListCtl_MouseUpEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_DblClick(_EMListCtl_DblClickEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_DblClick(_EMListCtl_DblClickEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_KeyDown(_EMListCtl_KeyDownEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_KeyDown(_EMListCtl_KeyDownEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_KeyUp(_EMListCtl_KeyUpEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_KeyUp(_EMListCtl_KeyUpEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_KeyPress(_EMListCtl_KeyPressEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_KeyPress(_EMListCtl_KeyPressEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void add_RClick(_EMListCtl_RClickEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] public virtual extern void remove_RClick(_EMListCtl_RClickEventHandler handler);
 
     }
     /// <summary>
@@ -164,6 +227,51 @@ namespace Quadetro
         bool get_Selected(int Index);
         [DispId(0x30), SpecialName, MethodImpl(MethodImplOptions.InternalCall)]
         void set_Selected(int Index, [In] bool pVal);
+        [DispId(18), SpecialName, MethodImpl(MethodImplOptions.InternalCall)]
+        string get_List(int Index);
+        [DispId(18), SpecialName, MethodImpl(MethodImplOptions.InternalCall)]
+        void set_List(int Index, [In, MarshalAs(UnmanagedType.BStr)] string pVal);
+        [DispId(-501), ComAliasName("stdole.OLE_COLOR")] uint BackColor { get; set; }
+        [DispId(-512), ComAliasName("stdole.IFontDisp")] IFontDisp Font { get; set; }
+        [DispId(-513), ComAliasName("stdole.OLE_COLOR")] uint ForeColor { get; set; }
+        [DispId(-514)] bool Enabled { get; set; }
+        [DispId(-515)] int hWnd { get; }
+        [DispId(-516)] bool TabStop { get; set; }
+        [DispId(-518)] string Caption { get; set; }
+        [DispId(-521)] MousePointer MousePointer { get; set; }
+        [DispId(1)] BorderEffects ListBorderEffect { get; set; }
+        [DispId(2)] BorderEffects CaptionBorderEffect { get; set; }
+        [DispId(3)] BorderEffects HeadingsBorderEffect { get; set; }
+        [DispId(4)] string ColDelimiter { get; set; }
+        [DispId(7), ComAliasName("stdole.OLE_COLOR")] uint ThreedShadowColor { get; set; }
+        [DispId(8), ComAliasName("stdole.OLE_COLOR")] uint ThreedDarkShadowColor { get; set; }
+        [DispId(9), ComAliasName("stdole.OLE_COLOR")] uint ThreedHiliteColor { get; set; }
+        [DispId(10), ComAliasName("stdole.OLE_COLOR")] uint ThreedFaceColor { get; set; }
+        [DispId(13)] string Version { get; set; }
+        [DispId(15)] int ListCount { get; set; }
+        [DispId(19)] Alignment CaptionAlignment { get; set; }
+        [DispId(20)] int ListIndex { get; set; }
+        [DispId(21)] short ColumnIndex { get; }
+        [DispId(22)] int TopIndex { get; set; }
+        [DispId(23)] object Columns { get; }
+        [DispId(26)] int InternalListCount { get; set; }
+        [DispId(27)] MultiSelectModes MultiSelect { get; set; }
+        [DispId(28), ComAliasName("stdole.OLE_COLOR")] uint HiliteColor { get; set; }
+        [DispId(29), ComAliasName("stdole.OLE_COLOR")] uint HiliteTextColor { get; set; }
+        [DispId(34)] bool Sorted { get; set; }
+        [DispId(35)] string SortOrder { get; set; }
+        [DispId(36)] bool MouseOverHeading { get; }
+        [DispId(37)] bool MouseOverCaption { get; }
+        [DispId(38)] bool MouseOverList { get; }
+        [DispId(40)] DividerEffects VertDividers { get; set; }
+        [DispId(41)] DividerEffects HorzDividers { get; set; }
+        [DispId(42), ComAliasName("stdole.OLE_COLOR")] uint VertDivForeColor { get; set; }
+        [DispId(43), ComAliasName("stdole.OLE_COLOR")] uint HorzDivForeColor { get; set; }
+        [DispId(44)] object CaptionPaintObject { get; set; }
+        [DispId(46)] bool ColRowOrder { get; set; }
+        [DispId(51)] int NewIndex { get; }
+        [DispId(52)] ScrollbarEnables Scrollbars { get; set; }
+        [DispId(53)] string LicenseKey { get; set; }
     }
     /// <summary>
     /// Callback interface for owner-drawn columns. Each member returns a bool to the control, so

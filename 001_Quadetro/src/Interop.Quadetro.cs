@@ -215,7 +215,7 @@ namespace Quadetro {
                                 // Once no sinks remain, the connection point is released and both
                                 // fields are cleared. The next add_* call then runs Init again and
                                 // obtains a new connection point from the container.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject((Object)m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint   = null;
                                 m_aEventSinkHelpers = null;
                             }                                              
@@ -273,7 +273,7 @@ namespace Quadetro {
                             
                             // release the collection if the last helper was removed
                             if(nCount <= 1) {
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject((Object)m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint   = null;
                                 m_aEventSinkHelpers = null;
                             }                                              
@@ -329,7 +329,7 @@ namespace Quadetro {
                             
                             // release the collection if the last helper was removed
                             if(nCount <= 1) {
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject((Object)m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint   = null;
                                 m_aEventSinkHelpers = null;
                             }                                              
@@ -385,7 +385,7 @@ namespace Quadetro {
                             
                             // release the collection if the last helper was removed
                             if(nCount <= 1) {
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject((Object)m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint   = null;
                                 m_aEventSinkHelpers = null;
                             }                                              
@@ -441,7 +441,7 @@ namespace Quadetro {
                             
                             // release the collection if the last helper was removed
                             if(nCount <= 1) {
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject((Object)m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint   = null;
                                 m_aEventSinkHelpers = null;
                             }                                              
@@ -497,7 +497,7 @@ namespace Quadetro {
                             
                             // release the collection if the last helper was removed
                             if(nCount <= 1) {
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject((Object)m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint   = null;
                                 m_aEventSinkHelpers = null;
                             }                                              
@@ -553,7 +553,7 @@ namespace Quadetro {
                             
                             // release the collection if the last helper was removed
                             if(nCount <= 1) {
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject((Object)m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint   = null;
                                 m_aEventSinkHelpers = null;
                             }                                              
@@ -609,7 +609,7 @@ namespace Quadetro {
                             
                             // release the collection if the last helper was removed
                             if(nCount <= 1) {
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject((Object)m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint   = null;
                                 m_aEventSinkHelpers = null;
                             }                                              
@@ -665,7 +665,7 @@ namespace Quadetro {
                             
                             // release the collection if the last helper was removed
                             if(nCount <= 1) {
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject((Object)m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint   = null;
                                 m_aEventSinkHelpers = null;
                             }                                              

@@ -233,7 +233,7 @@ Partial Class Form1
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.EvtList.Location = New System.Drawing.Point(3, 3)
         Me.EvtList.Name = "EvtList"
-        Me.EvtList.OcxState = CType(resources.GetObject("EvtList.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.EvtList.OcxState = CType(resources.GetObject("EvtList.OcxState"), AxQuadetro.AxMList.State)
         Me.EvtList.Size = New System.Drawing.Size(704, 344)
         Me.EvtList.TabIndex = 1
         '
@@ -305,7 +305,7 @@ Partial Class Form1
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ResultList.Location = New System.Drawing.Point(3, 53)
         Me.ResultList.Name = "ResultList"
-        Me.ResultList.OcxState = CType(resources.GetObject("ResultList.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.ResultList.OcxState = CType(resources.GetObject("ResultList.OcxState"), AxQuadetro.AxMList.State)
         Me.ResultList.Size = New System.Drawing.Size(704, 353)
         Me.ResultList.TabIndex = 1
         '

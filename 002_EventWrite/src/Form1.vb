@@ -267,8 +267,8 @@ Public Class Form1
                     iow = EvtList.ListCount - 1
                     ' Sorting is off during the load, so the item just added sits at ListCount - 1
                     ' and gets these colors.
-                    EvtList.ItemBackColor(iow) = eBck
-                    EvtList.ItemForeColor(iow) = eFor
+                    EvtList.set_ItemBackColor(iow, eBck)
+                    EvtList.set_ItemForeColor(iow, eFor)
                 End If
                 ' Progress shows every 100 listed rows, and DoEvents here lets a close request set
                 ' Terminate_Flag. While nothing is listed, ListCount is 0 and this runs on every
@@ -361,7 +361,7 @@ Public Class Form1
         ' The summary is built from the still-unsorted list, so the description kept per code
         ' comes from the first matching row in load order.
         For c = 0 To EvtList.ListCount - 1
-            itmlst = EvtList.List(c)
+            itmlst = EvtList.get_List(c)
             lstitem = Split(itmlst, "~")
 
             ii1 = stypes.IndexOf(lstitem(2))
@@ -472,7 +472,7 @@ Public Class Form1
         Dim txt_inx As Integer
 
         For c = 0 To EvtList.ListCount - 1
-            itmlst = EvtList.List(c)
+            itmlst = EvtList.get_List(c)
             lstitem = Split(itmlst, "~")
 
             ii1 = stypes.IndexOf(lstitem(2))
@@ -540,7 +540,7 @@ Public Class Form1
         c = 0
         Do Until c >= EvtList.ListCount
             If Terminate_Flag = True Then Exit Sub
-            itmlst = EvtList.List(c)
+            itmlst = EvtList.get_List(c)
             lstitem = Split(itmlst, "~")
             If ctyp.Length = 0 Then
                 ctype2 = Trim(lstitem(1))
@@ -549,44 +549,44 @@ Public Class Form1
             End If
             If StrComp(lstitem(2), fn, CompareMethod.Text) = 0 And StrComp(lstitem(1), ctype2, CompareMethod.Text) = 0 Then
                 ResultList.AddItem(itmlst)
-                myColor = EvtList.ItemBackColor(c)
+                myColor = EvtList.get_ItemBackColor(c)
                 ' Colors are mapped back by Color.Name: Aqua, Lime, Yellow, LightGray, Red, Black
                 ' and White match the values set in loadevtfile. An unmatched back color becomes
                 ' white and an unmatched fore color becomes black.
                 If StrComp(myColor.Name, "Aqua", CompareMethod.Text) = 0 Then
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cCYN
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cCYN)
                 ElseIf StrComp(myColor.Name, "Lime", CompareMethod.Text) = 0 Then
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cGRN
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cGRN)
                 ElseIf StrComp(myColor.Name, "Yellow", CompareMethod.Text) = 0 Then
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cYEL
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cYEL)
                 ElseIf StrComp(myColor.Name, "LightGray", CompareMethod.Text) = 0 Then
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cGRY
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cGRY)
                 ElseIf StrComp(myColor.Name, "Red", CompareMethod.Text) = 0 Then
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cRED
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cRED)
                 ElseIf StrComp(myColor.Name, "Black", CompareMethod.Text) = 0 Then
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cBLK
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cBLK)
                 ElseIf StrComp(myColor.Name, "White", CompareMethod.Text) = 0 Then
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cWHT
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cWHT)
                 Else
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cWHT
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cWHT)
                 End If
-                myColor = EvtList.ItemForeColor(c)
+                myColor = EvtList.get_ItemForeColor(c)
                 If StrComp(myColor.Name, "Aqua", CompareMethod.Text) = 0 Then
-                    ResultList.ItemForeColor(ResultList.ListCount - 1) = cCYN
+                    ResultList.set_ItemForeColor(ResultList.ListCount - 1, cCYN)
                 ElseIf StrComp(myColor.Name, "Lime", CompareMethod.Text) = 0 Then
-                    ResultList.ItemForeColor(ResultList.ListCount - 1) = cGRN
+                    ResultList.set_ItemForeColor(ResultList.ListCount - 1, cGRN)
                 ElseIf StrComp(myColor.Name, "Yellow", CompareMethod.Text) = 0 Then
-                    ResultList.ItemForeColor(ResultList.ListCount - 1) = cYEL
+                    ResultList.set_ItemForeColor(ResultList.ListCount - 1, cYEL)
                 ElseIf StrComp(myColor.Name, "LightGray", CompareMethod.Text) = 0 Then
-                    ResultList.ItemForeColor(ResultList.ListCount - 1) = cGRY
+                    ResultList.set_ItemForeColor(ResultList.ListCount - 1, cGRY)
                 ElseIf StrComp(myColor.Name, "Red", CompareMethod.Text) = 0 Then
-                    ResultList.ItemForeColor(ResultList.ListCount - 1) = cRED
+                    ResultList.set_ItemForeColor(ResultList.ListCount - 1, cRED)
                 ElseIf StrComp(myColor.Name, "Black", CompareMethod.Text) = 0 Then
-                    ResultList.ItemForeColor(ResultList.ListCount - 1) = cBLK
+                    ResultList.set_ItemForeColor(ResultList.ListCount - 1, cBLK)
                 ElseIf StrComp(myColor.Name, "White", CompareMethod.Text) = 0 Then
-                    ResultList.ItemForeColor(ResultList.ListCount - 1) = cWHT
+                    ResultList.set_ItemForeColor(ResultList.ListCount - 1, cWHT)
                 Else
-                    ResultList.ItemForeColor(ResultList.ListCount - 1) = cBLK
+                    ResultList.set_ItemForeColor(ResultList.ListCount - 1, cBLK)
                 End If
             End If
             c = c + 1
@@ -692,10 +692,10 @@ Public Class Form1
         End Try
     End Sub
     Private Sub EvtList_DblClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles EvtList.DblClick
-        SelTXT.Text = EvtList.List(EvtList.ListIndex)
+        SelTXT.Text = EvtList.get_List(EvtList.ListIndex)
     End Sub
     Private Sub ResultList_DblClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ResultList.DblClick
-        SelTXT.Text = ResultList.List(ResultList.ListIndex)
+        SelTXT.Text = ResultList.get_List(ResultList.ListIndex)
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim lstitem() As String
@@ -715,7 +715,7 @@ Public Class Form1
 
         Me.Cursor = Cursors.WaitCursor
         Do Until c >= EvtList.ListCount
-            itmlst = EvtList.List(c)
+            itmlst = EvtList.get_List(c)
             lstitem = Split(itmlst, "~")
 
             ' A numeric search matches the event code field exactly. Any other text matches
@@ -727,13 +727,13 @@ Public Class Form1
             ElseIf InStr(lstitem(4), searchstr, CompareMethod.Text) > 0 Then
                 ResultList.AddItem(itmlst)
                 ' Only Aqua, Lime and Yellow backgrounds are carried over here.
-                myColor = EvtList.ItemBackColor(c)
+                myColor = EvtList.get_ItemBackColor(c)
                 If StrComp(myColor.Name, "Aqua", CompareMethod.Text) = 0 Then
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cCYN
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cCYN)
                 ElseIf StrComp(myColor.Name, "Lime", CompareMethod.Text) = 0 Then
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cGRN
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cGRN)
                 ElseIf StrComp(myColor.Name, "Yellow", CompareMethod.Text) = 0 Then
-                    ResultList.ItemBackColor(ResultList.ListCount - 1) = cYEL
+                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cYEL)
                 End If
                 cntr = cntr + 1
             End If

@@ -18,54 +18,53 @@ namespace AxQuadetro
 			this.parent = parent ;
 		}
 
-		public void OnClick()
+		public void Click()
 		{
 			parent.RaiseOnClickEvent(parent, new EventArgs());
 		}
 	
-		public void OnMouseMove(int Button, int Shift, int X, int Y)
+		public void MouseMove(short Button, short Shift, int X, int Y)
 		{
-			// Button and Shift are narrowed to short to fit the event args constructors. Values
-			// outside the short range would wrap.
+			// Button and Shift arrive as short, as the event args constructors take them.
 			parent.RaiseOnMouseMoveEvent(parent,new _EMListCtl_MouseMoveEvent((short)Button, (short)Shift, X, Y));
 		}
 	
-		public void OnMouseDown(int Button, int Shift, int X, int Y)
+		public void MouseDown(short Button, short Shift, int X, int Y)
 		{
 			parent.RaiseOnMouseDownEvent(parent,new _EMListCtl_MouseDownEvent((short)Button, (short)Shift, X, Y));
 		}
 	
-		public void OnMouseUp(int Button, int Shift, int X, int Y)
+		public void MouseUp(short Button, short Shift, int X, int Y)
 		{
 			parent.RaiseOnMouseUpEvent(parent,new _EMListCtl_MouseUpEvent((short)Button, (short)Shift, X, Y));
 		}
 
-		public void OnDblClick()
+		public void DblClick()
 		{
 			parent.RaiseOnDblClick(parent, new EventArgs());
 		}
 
 	
 		/// <summary>
-		/// KeyCode arrives by ref, but only a copy goes into the event args, so handlers cannot
+		/// KeyCode arrives by value and a copy goes into the event args, so handlers cannot
 		/// change the key the control sees.
 		/// </summary>
-		public void OnKeyDown(ref int KeyCode, int Shift)
+		public void KeyDown(short KeyCode, short Shift)
 		{
 			parent.RaiseOnKeyDownEvent(parent,new _EMListCtl_KeyDownEvent((short)KeyCode, (short)Shift));
 		}
 
-		public void OnKeyUp(ref int KeyCode, int Shift)
+		public void KeyUp(short KeyCode, short Shift)
 		{
 			parent.RaiseOnKeyUpEvent(parent,new _EMListCtl_KeyUpEvent((short)KeyCode, (short)Shift));
 		}
 
-		public void OnKeyPress(ref int KeyAscii)
+		public void KeyPress(short KeyAscii)
 		{
 			parent.RaiseOnKeyPressEvent(parent,new _EMListCtl_KeyPressEvent((short)KeyAscii));
 		}
 
-		public void OnRClick()
+		public void RClick()
 		{
 			parent.RaiseOnRClick(parent, new EventArgs());
 		}
