@@ -729,11 +729,11 @@ Public Class Form1
                 ' Only Aqua, Lime and Yellow backgrounds are carried over here.
                 myColor = EvtList.get_ItemBackColor(c)
                 If StrComp(myColor.Name, "Aqua", CompareMethod.Text) = 0 Then
-                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cCYN)
+                    ResultList.set_ItemBackColor(ResultList.NewIndex, cCYN)
                 ElseIf StrComp(myColor.Name, "Lime", CompareMethod.Text) = 0 Then
-                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cGRN)
+                    ResultList.set_ItemBackColor(ResultList.NewIndex, cGRN)
                 ElseIf StrComp(myColor.Name, "Yellow", CompareMethod.Text) = 0 Then
-                    ResultList.set_ItemBackColor(ResultList.ListCount - 1, cYEL)
+                    ResultList.set_ItemBackColor(ResultList.NewIndex, cYEL)
                 End If
                 cntr = cntr + 1
             End If
@@ -778,7 +778,7 @@ Public Class Form1
         currentappldir = CurDir()
     End Sub
 
-    Private Sub AscendRB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AscendRB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AscendRB.Click, DescendRB.Click
         Me.Cursor = Cursors.WaitCursor
         EvtList.Caption = "Event Log Items= " & EvtList.ListCount & "   ...Now Sorting"
         ResultList.Caption = "Event Log Items= " & ResultList.ListCount & "   ...Now Sorting"
