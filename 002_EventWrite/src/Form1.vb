@@ -23,8 +23,8 @@ Public Class Form1
     Public ntypes(,) As Integer
     Public nchks(,) As Integer
     ''' <summary>
-    ''' ntext(source * 100 + slot) holds the first description seen for that code. For example,
-    ''' source 3, slot 7 uses index 307. Indexes stay distinct only while the slot is below 100.
+    ''' ntext(slot * stypes.Count + source) holds the first description seen for that code. For
+    ''' example, with 5 sources, source 3, slot 7 uses index 38. It grows with ntypes.
     ''' </summary>
     Public ntext() As String
     Public Srvinx As Integer = -1
@@ -312,8 +312,9 @@ Public Class Form1
         ntypes = Nothing
         nchks = Nothing
         ntext = Nothing
-        ' ReDim gives indexes 0 to 10000, but the loop blanks only 0 to 9999. The last slot stays
-        ' Nothing, which ChkListBox_SelectedIndexChanged shows as empty text.
+        ' ReDim gives indexes 0 to 10000, but the loop blanks only 0 to 9999, and the summary below
+        ' resizes it with ntypes. A slot left Nothing shows in ChkListBox_SelectedIndexChanged as
+        ' empty text.
         ReDim ntext(10000)
         For ii = 0 To 9999
             ntext(ii) = ""
@@ -364,7 +365,7 @@ Public Class Form1
             itmlst = EvtList.get_List(c)
             lstitem = Split(itmlst, "~")
 
-            ii1 = stypes.IndexOf(lstitem(2))
+            ii1 = Array.FindIndex(stypes.ToArray(), Function(s) StrComp(s, Trim(lstitem(2)), CompareMethod.Text) = 0)
             ii2 = 0
             ser_actual = CType(lstitem(1), Integer)
             Try
@@ -392,13 +393,13 @@ Public Class Form1
             If ij = 0 And ii3 > 0 Then
                 ntypes(ii1, ii2) = CType(lstitem(1), Integer)
                 nchks(ii1, ii2) = 1
-                txt_inx = (ii1 * 100) + ii2
+                txt_inx = (ii2 * stypes.Count) + ii1
                 ntext(txt_inx) = lstitem(4)
             ElseIf ii2 >= ii3 Then
-                ReDim Preserve ntypes(stypes.Count - 1, ii2), nchks(stypes.Count - 1, ii2)
+                ReDim Preserve ntypes(stypes.Count - 1, ii2), nchks(stypes.Count - 1, ii2), ntext(stypes.Count * (ii2 + 1) - 1)
                 ntypes(ii1, ii2) = CType(lstitem(1), Integer)
                 nchks(ii1, ii2) = 1
-                txt_inx = (ii1 * 100) + ii2
+                txt_inx = (ii2 * stypes.Count) + ii1
                 ntext(txt_inx) = lstitem(4)
             End If
         Next
@@ -475,7 +476,7 @@ Public Class Form1
             itmlst = EvtList.get_List(c)
             lstitem = Split(itmlst, "~")
 
-            ii1 = stypes.IndexOf(lstitem(2))
+            ii1 = Array.FindIndex(stypes.ToArray(), Function(s) StrComp(s, Trim(lstitem(2)), CompareMethod.Text) = 0)
             ii2 = 0
             ser_actual = CType(lstitem(1), Integer)
             Try
@@ -497,13 +498,13 @@ Public Class Form1
             If ij = 0 And ii3 > 0 Then
                 ntypes(ii1, ii2) = CType(lstitem(1), Integer)
                 nchks(ii1, ii2) = 1
-                txt_inx = (ii1 * 100) + ii2
+                txt_inx = (ii2 * stypes.Count) + ii1
                 ntext(txt_inx) = lstitem(4)
             ElseIf ii2 >= ii3 Then
-                ReDim Preserve ntypes(stypes.Count - 1, ii2), nchks(stypes.Count - 1, ii2)
+                ReDim Preserve ntypes(stypes.Count - 1, ii2), nchks(stypes.Count - 1, ii2), ntext(stypes.Count * (ii2 + 1) - 1)
                 ntypes(ii1, ii2) = CType(lstitem(1), Integer)
                 nchks(ii1, ii2) = 1
-                txt_inx = (ii1 * 100) + ii2
+                txt_inx = (ii2 * stypes.Count) + ii1
                 ntext(txt_inx) = lstitem(4)
             End If
         Next
@@ -547,7 +548,7 @@ Public Class Form1
             Else
                 ctype2 = ctyp
             End If
-            If StrComp(lstitem(2), fn, CompareMethod.Text) = 0 And StrComp(lstitem(1), ctype2, CompareMethod.Text) = 0 Then
+            If StrComp(Trim(lstitem(2)), fn, CompareMethod.Text) = 0 And StrComp(lstitem(1), ctype2, CompareMethod.Text) = 0 Then
                 ResultList.AddItem(itmlst)
                 myColor = EvtList.get_ItemBackColor(c)
                 ' Colors are mapped back by Color.Name: Aqua, Lime, Yellow, LightGray, Red, Black
@@ -611,6 +612,7 @@ Public Class Form1
     End Sub
 
     Private Sub ListBox_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox.DoubleClick
+        If ListBox.SelectedIndex < 0 Then Exit Sub
         Dim lstitem() As String = Split(ListBox.Items(ListBox.SelectedIndex), ",")
         Dim lstitem2 As String = Trim(lstitem(0))
         If IsNumeric(lstitem2) = True Then
@@ -663,7 +665,7 @@ Public Class Form1
                     chk = False
                 End If
                 ListBox2.Items.Add(ctyp)
-                Dim myinx As Integer = (mSel * 100) + i
+                Dim myinx As Integer = (i * stypes.Count) + mSel
 
                 If ntext(myinx) Is Nothing Then
                     ListBox3.Items.Add("")
@@ -682,7 +684,7 @@ Public Class Form1
     ''' Setting textedit to True turns this off. The selected source and code become the filter.
     ''' </summary>
     Private Sub ChkListBox2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox2.DoubleClick
-        If textedit = True Then Exit Sub
+        If textedit = True Or ListBox2.SelectedIndex < 0 Then Exit Sub
         CBox2.Text = ListBox.Items(ListBox.SelectedIndex)
         SelTXT.Text = ListBox2.Items(ListBox2.SelectedIndex)
         Try
@@ -719,10 +721,11 @@ Public Class Form1
             lstitem = Split(itmlst, "~")
 
             ' A numeric search matches the event code field exactly. Any other text matches
-            ' anywhere in the description, ignoring case. cntr counts only description matches.
+            ' anywhere in the description, ignoring case. cntr counts the matches of either kind.
             If IsNumeric(searchstr) = True Then
                 If StrComp(lstitem(1), searchstr, CompareMethod.Text) = 0 Then
                     ResultList.AddItem(itmlst)
+                    cntr = cntr + 1
                 End If
             ElseIf InStr(lstitem(4), searchstr, CompareMethod.Text) > 0 Then
                 ResultList.AddItem(itmlst)

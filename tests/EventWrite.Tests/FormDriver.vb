@@ -33,9 +33,7 @@ Module FormDriver
         f.stypes = New ArrayList From {"Disk", "Service"}
         f.ntypes = New Integer(,) {{1001, 1002}, {7036, 1001}}
         f.nchks = New Integer(,) {{1, 1}, {1, 1}}
-        ReDim f.ntext(10000)
-        f.ntext(0) = "HOST1 bad sector" : f.ntext(1) = "HOST1 disk nearly full"
-        f.ntext(100) = "HOST1 service started" : f.ntext(101) = "HOST2 logon"
+        f.ntext = New String() {"HOST1 bad sector", "HOST1 service started", "HOST1 disk nearly full", "HOST2 logon"}
         For Each s In f.stypes
             f.CBox2.Items.Add(s)
             f.ListBox.Items.Add(s)

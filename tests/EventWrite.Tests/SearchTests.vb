@@ -14,6 +14,14 @@ Public Class SearchTests
         Assert.Equal("Service", f.CBox2.Text)
         Assert.Equal(2, f.ResultList.ListCount)
         Assert.Equal("Aqua", f.ResultList.get_ItemForeColor(1).Name)
+        ' A row whose source has spaces around it is still that source's row.
+        f.EvtList.AddItem("Info~7040~ Service ~2023/11/16 10:00:00~HOST1 start type changed~2023/11/16 10:00:00")
+        Raise(f.ListBox, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal(3, f.ResultList.ListCount)
+        ' A double-click with no source selected leaves the rows as they are.
+        f.ListBox.SelectedIndex = -1
+        Raise(f.ListBox, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal(3, f.ResultList.ListCount)
         f.Close()
     End Sub
 
@@ -47,6 +55,9 @@ Public Class SearchTests
         Dim f = ShowForm()
         LoadRows(f)
         f.ListBox.SelectedIndex = 1
+        ' A double-click with no code selected does nothing.
+        Raise(f.ListBox2, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal("", f.SelTXT.Text)
         f.ListBox2.SelectedIndex = 1
         Raise(f.ListBox2, "OnDoubleClick", EventArgs.Empty)
         Assert.Equal("1001", f.SelTXT.Text)
