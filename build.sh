@@ -3,7 +3,7 @@
 set -e
 cd "$(dirname "$0")"
 dotnet build EventWrite.slnx -nologo -v q
-out=002_EventWrite/src/bin/Debug/net48
+out=EventWrite/src/bin/Debug/net48
 gcc -std=c99 -Wall -O2 -shared -fPIC -o $out/libEvtLogCvt.so stubs/EvtLogCvt/EvtLogCvt.c
 [ "$1" = test ] || exit 0
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
