@@ -133,30 +133,13 @@ namespace Quadetro {
         {
             Guid eventsGuid;
             System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
-            // The interface ID of the control's outgoing event interface, written in Guid byte
-            // order. It must match the control's type library exactly, or FindConnectionPoint
-            // fails.
-            eventsGuid = new System.Guid(new byte[] {
-                                    192,
-                                    184,
-                                    215,
-                                    123,
-                                    254,
-                                    253,
-                                    208,
-                                    17,
-                                    158,
-                                    21,
-                                    0,
-                                    32,
-                                    175,
-                                    214,
-                                    169,
-                                    213});
+            // The interface ID of the control's outgoing event interface. It must match the
+            // control's type library exactly, or FindConnectionPoint fails.
+            eventsGuid = typeof(_EMListCtl).GUID;
             // Fails with a COM exception if the control does not expose this event interface. In
             // that case m_ConnectionPoint stays null and no sink is created.
             m_ConnectionPointContainer.FindConnectionPoint( ref eventsGuid, out connectionPoint);
-            m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(connectionPoint);
+            m_ConnectionPoint = connectionPoint;
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -173,14 +156,12 @@ namespace Quadetro {
                 }
                 _EMListCtl_SinkHelper helper = new _EMListCtl_SinkHelper();
 
-                Int32 dwCookie = 0;
                 // Advise must succeed before the sink is stored. If it throws, the sink never
                 // enters the list, and remove_* will not try to unadvise a cookie that was never
                 // issued.
-                m_ConnectionPoint.Advise( (Object)helper, out dwCookie);
-                helper.m_dwCookie = dwCookie;
+                m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_ClickDelegate = handler;
-                m_aEventSinkHelpers.Add((Object)helper);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -242,11 +223,9 @@ namespace Quadetro {
                 }
                 _EMListCtl_SinkHelper helper = new _EMListCtl_SinkHelper();
 
-                Int32 dwCookie = 0;
-                m_ConnectionPoint.Advise( (Object)helper, out dwCookie);
-                helper.m_dwCookie = dwCookie;
+                m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_MouseMoveDelegate = handler;
-                m_aEventSinkHelpers.Add((Object)helper);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -298,11 +277,9 @@ namespace Quadetro {
                 }
                 _EMListCtl_SinkHelper helper = new _EMListCtl_SinkHelper();
 
-                Int32 dwCookie = 0;
-                m_ConnectionPoint.Advise( (Object)helper, out dwCookie);
-                helper.m_dwCookie = dwCookie;
+                m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_MouseDownDelegate = handler;
-                m_aEventSinkHelpers.Add((Object)helper);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -354,11 +331,9 @@ namespace Quadetro {
                 }
                 _EMListCtl_SinkHelper helper = new _EMListCtl_SinkHelper();
 
-                Int32 dwCookie = 0;
-                m_ConnectionPoint.Advise( (Object)helper, out dwCookie);
-                helper.m_dwCookie = dwCookie;
+                m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_MouseUpDelegate = handler;
-                m_aEventSinkHelpers.Add((Object)helper);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -410,11 +385,9 @@ namespace Quadetro {
                 }
                 _EMListCtl_SinkHelper helper = new _EMListCtl_SinkHelper();
 
-                Int32 dwCookie = 0;
-                m_ConnectionPoint.Advise( (Object)helper, out dwCookie);
-                helper.m_dwCookie = dwCookie;
+                m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_DblClickDelegate = handler;
-                m_aEventSinkHelpers.Add((Object)helper);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -466,11 +439,9 @@ namespace Quadetro {
                 }
                 _EMListCtl_SinkHelper helper = new _EMListCtl_SinkHelper();
 
-                Int32 dwCookie = 0;
-                m_ConnectionPoint.Advise( (Object)helper, out dwCookie);
-                helper.m_dwCookie = dwCookie;
+                m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_KeyDownDelegate = handler;
-                m_aEventSinkHelpers.Add((Object)helper);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -522,11 +493,9 @@ namespace Quadetro {
                 }
                 _EMListCtl_SinkHelper helper = new _EMListCtl_SinkHelper();
 
-                Int32 dwCookie = 0;
-                m_ConnectionPoint.Advise( (Object)helper, out dwCookie);
-                helper.m_dwCookie = dwCookie;
+                m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_KeyUpDelegate = handler;
-                m_aEventSinkHelpers.Add((Object)helper);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -578,11 +547,9 @@ namespace Quadetro {
                 }
                 _EMListCtl_SinkHelper helper = new _EMListCtl_SinkHelper();
 
-                Int32 dwCookie = 0;
-                m_ConnectionPoint.Advise( (Object)helper, out dwCookie);
-                helper.m_dwCookie = dwCookie;
+                m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_KeyPressDelegate = handler;
-                m_aEventSinkHelpers.Add((Object)helper);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -634,11 +601,9 @@ namespace Quadetro {
                 }
                 _EMListCtl_SinkHelper helper = new _EMListCtl_SinkHelper();
 
-                Int32 dwCookie = 0;
-                m_ConnectionPoint.Advise( (Object)helper, out dwCookie);
-                helper.m_dwCookie = dwCookie;
+                m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_RClickDelegate = handler;
-                m_aEventSinkHelpers.Add((Object)helper);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally {
                 System.Threading.Monitor.Exit(this);
@@ -746,11 +711,11 @@ namespace Quadetro {
 
         /// <summary>
         /// DispId -4 is the standard new-enum member. The custom marshaler turns the returned
-        /// IEnumVARIANT into an IEnumerator so that foreach works. TypeLibFunc 1 marks the member
-        /// as restricted, which hides it from late-bound callers.
+        /// IEnumVARIANT into an IEnumerator so that foreach works. FRestricted marks the member as
+        /// restricted, which hides it from late-bound callers.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [TypeLibFunc((short)1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [DispId(-4)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         public virtual extern System.Collections.IEnumerator GetEnumerator();
@@ -818,7 +783,7 @@ namespace Quadetro {
         /// bound to DispId -4.
         /// </summary>
         [DispId(-4)]
-        [TypeLibFunc((short)1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         new System.Collections.IEnumerator GetEnumerator();

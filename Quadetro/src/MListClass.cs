@@ -10,7 +10,7 @@ namespace Quadetro
     /// every call goes to the COM object through the listed DispIds; a DispId must match the type
     /// library or the call reaches the wrong member.
     /// </summary>
-    [ComImport, ComSourceInterfaces("Quadetro._EMListCtl\0\0"), Guid("9FE255DF-F32E-11D0-9E15-444553540000"), TypeLibType(2), ClassInterface(ClassInterfaceType.None)]
+    [ComImport, ComSourceInterfaces("Quadetro._EMListCtl\0\0"), Guid("9FE255DF-F32E-11D0-9E15-444553540000"), TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None)]
     public class MListClass : IMListCtl, MList, _EMListCtl_Event
     {
         /// <summary>
@@ -33,10 +33,10 @@ namespace Quadetro
         [DispId(17), MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void ReplaceItem([MarshalAs(UnmanagedType.BStr)] string NewItem, int Index);
         /// <summary>
-        /// TypeLibFunc(0x40) marks this member hidden in the type library, so object browsers do
-        /// not list it, but it stays callable.
+        /// FHidden hides this member in the type library, so object browsers do not list it, but it
+        /// stays callable.
         /// </summary>
-        [DispId(0x18), MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(0x40)]
+        [DispId(0x18), MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern void MakeDirty();
         [DispId(0x19), MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void Clear();
@@ -169,11 +169,11 @@ namespace Quadetro
 
     }
     /// <summary>
-    /// TypeLibType(0x10c0) marks this interface dual, hidden from browsers, and non-extensible, so
-    /// it can be called through its vtable as well as by dispatch. The member order here must
+    /// The type flags mark this interface dual, dispatchable and non-extensible, so it can be
+    /// called through its vtable as well as by dispatch. The member order here must
     /// follow the type library's vtable order.
     /// </summary>
-    [ComImport, Guid("9FE255DE-F32E-11D0-9E15-444553540000"), TypeLibType(0x10c0)]
+    [ComImport, Guid("9FE255DE-F32E-11D0-9E15-444553540000"), TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     public interface IMListCtl
     {
         /// <summary>
@@ -188,7 +188,7 @@ namespace Quadetro
         void RemoveItem(int Index);
         [DispId(17), MethodImpl(MethodImplOptions.InternalCall)]
         void ReplaceItem([MarshalAs(UnmanagedType.BStr)] string NewItem, int Index);
-        [DispId(0x18), TypeLibFunc(0x40), MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x18), TypeLibFunc(TypeLibFuncFlags.FHidden), MethodImpl(MethodImplOptions.InternalCall)]
         void MakeDirty();
         [DispId(0x19), MethodImpl(MethodImplOptions.InternalCall)]
         void Clear();
@@ -277,7 +277,7 @@ namespace Quadetro
     /// Callback interface for owner-drawn columns. Each member returns a bool to the control, so
     /// callers painting rows themselves answer through these values.
     /// </summary>
-    [ComImport, TypeLibType(0x10c0), Guid("962CA683-1863-11D1-8961-0020AFD69FB5")]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), Guid("962CA683-1863-11D1-8961-0020AFD69FB5")]
     public interface MListPaint
     {
         [DispId(1), MethodImpl(MethodImplOptions.InternalCall)]
@@ -293,7 +293,7 @@ namespace Quadetro
     /// Coclass wrapper for the paint callback; like MListClass it forwards every call to the COM
     /// object by DispId.
     /// </summary>
-    [ComImport, ClassInterface(ClassInterfaceType.None), Guid("962CA684-1863-11D1-8961-0020AFD69FB5"), TypeLibType(2)]
+    [ComImport, ClassInterface(ClassInterfaceType.None), Guid("962CA684-1863-11D1-8961-0020AFD69FB5"), TypeLibType(TypeLibTypeFlags.FCanCreate)]
     public class IMListPaintClass : MListPaint, IMListPaint
     {
         [DispId(1), MethodImpl(MethodImplOptions.InternalCall)]
@@ -307,7 +307,7 @@ namespace Quadetro
     /// Callback interface for drawing the caption area; CaptionHeight, like ItemHeight, takes the
     /// height by ref so the callee can change it.
     /// </summary>
-    [ComImport, TypeLibType(0x10c0), Guid("50D513C3-3DEA-11D1-8974-0020AFD69FB5")]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), Guid("50D513C3-3DEA-11D1-8974-0020AFD69FB5")]
     public interface MCaptionPaint
     {
         [DispId(1), MethodImpl(MethodImplOptions.InternalCall)]
@@ -319,14 +319,13 @@ namespace Quadetro
     /// Drawing surface handed to the paint callbacks. Coordinates are floats and colours are
     /// OLE_COLOR as uint.
     /// </summary>
-    [ComImport, TypeLibType(0x10c0), Guid("962CA685-1863-11D1-8961-0020AFD69FB5")]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), Guid("962CA685-1863-11D1-8961-0020AFD69FB5")]
     public interface IMPicture
     {
         /// <summary>
-        /// Hidden in the type library through TypeLibFunc(0x40), yet still callable through the
-        /// interface.
+        /// Hidden in the type library through FHidden, yet still callable through the interface.
         /// </summary>
-        [DispId(3), TypeLibFunc(0x40), MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(3), TypeLibFunc(TypeLibFuncFlags.FHidden), MethodImpl(MethodImplOptions.InternalCall)]
         void Circle([In] int Step, [In] float X, [In] float Y, [In] float Radius, [In, ComAliasName("stdole.OLE_COLOR")] uint Color, [In] float Start, [In] float End, [In] float Aspect);
         [DispId(4), MethodImpl(MethodImplOptions.InternalCall)]
         void Cls();
@@ -354,7 +353,7 @@ namespace Quadetro
     /// Wrapper for a caller-supplied column comparer. CompareColumns returns a short that the list
     /// uses to order two cell strings of the given column.
     /// </summary>
-    [ComImport, Guid("24FCC9E4-3F67-11D1-8974-0020AFD69FB5"), ClassInterface(ClassInterfaceType.None), TypeLibType(2)]
+    [ComImport, Guid("24FCC9E4-3F67-11D1-8974-0020AFD69FB5"), ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate)]
     public class IMSortClass : MSort, IMSort
     {
         [DispId(1), MethodImpl(MethodImplOptions.InternalCall)]
