@@ -1127,14 +1127,12 @@ namespace AxQuadetro
 
 			// Reflection copies ref arguments back into the array. Slot 0 is read back after the
 			// call, so any change the control makes to items reaches the caller.
-			object[] args_ = new object[2];
-			args_[0] = items;
-			args_[1] =  Missing.Value;
+			object[] args = new object[2];
+			args[0] = items;
+			args[1] =  Missing.Value;
 
-			Type t_ = typeof(Quadetro.IMListCtl);
-			MethodInfo m_ = t_.GetMethod("PutItems");
-			m_.Invoke(ocx,args_);
-			items =  args_[0];
+			typeof(Quadetro.IMListCtl).GetMethod("PutItems").Invoke(ocx,args);
+			items =  args[0];
 		}
 
 		/// <summary>
@@ -1181,13 +1179,11 @@ namespace AxQuadetro
 			if (ocx == null) 
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AddItem",System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 
-			object[] args_ = new object[2];
-			args_[0] = item;
-			args_[1] =  Missing.Value;
+			object[] args = new object[2];
+			args[0] = item;
+			args[1] =  Missing.Value;
 
-			Type t_ = typeof(Quadetro.IMListCtl);
-			MethodInfo m_ = t_.GetMethod("AddItem");
-			m_.Invoke(ocx,args_);
+			typeof(Quadetro.IMListCtl).GetMethod("AddItem").Invoke(ocx,args);
 
 		}
 

@@ -25,18 +25,17 @@ namespace AxQuadetro
 	
 		public void MouseMove(short Button, short Shift, int X, int Y)
 		{
-			// Button and Shift arrive as short, as the event args constructors take them.
-			parent.RaiseOnMouseMoveEvent(parent,new _EMListCtl_MouseMoveEvent((short)Button, (short)Shift, X, Y));
+			parent.RaiseOnMouseMoveEvent(parent,new _EMListCtl_MouseMoveEvent(Button, Shift, X, Y));
 		}
 	
 		public void MouseDown(short Button, short Shift, int X, int Y)
 		{
-			parent.RaiseOnMouseDownEvent(parent,new _EMListCtl_MouseDownEvent((short)Button, (short)Shift, X, Y));
+			parent.RaiseOnMouseDownEvent(parent,new _EMListCtl_MouseDownEvent(Button, Shift, X, Y));
 		}
 	
 		public void MouseUp(short Button, short Shift, int X, int Y)
 		{
-			parent.RaiseOnMouseUpEvent(parent,new _EMListCtl_MouseUpEvent((short)Button, (short)Shift, X, Y));
+			parent.RaiseOnMouseUpEvent(parent,new _EMListCtl_MouseUpEvent(Button, Shift, X, Y));
 		}
 
 		public void DblClick()
@@ -51,17 +50,17 @@ namespace AxQuadetro
 		/// </summary>
 		public void KeyDown(short KeyCode, short Shift)
 		{
-			parent.RaiseOnKeyDownEvent(parent,new _EMListCtl_KeyDownEvent((short)KeyCode, (short)Shift));
+			parent.RaiseOnKeyDownEvent(parent,new _EMListCtl_KeyDownEvent(KeyCode, Shift));
 		}
 
 		public void KeyUp(short KeyCode, short Shift)
 		{
-			parent.RaiseOnKeyUpEvent(parent,new _EMListCtl_KeyUpEvent((short)KeyCode, (short)Shift));
+			parent.RaiseOnKeyUpEvent(parent,new _EMListCtl_KeyUpEvent(KeyCode, Shift));
 		}
 
 		public void KeyPress(short KeyAscii)
 		{
-			parent.RaiseOnKeyPressEvent(parent,new _EMListCtl_KeyPressEvent((short)KeyAscii));
+			parent.RaiseOnKeyPressEvent(parent,new _EMListCtl_KeyPressEvent(KeyAscii));
 		}
 
 		public void RClick()
