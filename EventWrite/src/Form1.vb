@@ -313,7 +313,7 @@ Public Class Form1
         nchks = Nothing
         ntext = Nothing
         ' ReDim gives indexes 0 to 10000, but the loop blanks only 0 to 9999, and the summary below
-        ' resizes it with ntypes. A slot left Nothing shows in ChkListBox_SelectedIndexChanged as
+        ' resizes it with ntypes. A slot left Nothing shows in ListBox_SelectedIndexChanged as
         ' empty text.
         ReDim ntext(10000)
         For ii = 0 To 9999
@@ -632,7 +632,7 @@ Public Class Form1
     ''' source, one row each, so the two lists line up by index. A cleared selection gives index -1,
     ''' and the array read throws into the Catch.
     ''' </summary>
-    Private Sub ChkListBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox.SelectedIndexChanged
+    Private Sub ListBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox.SelectedIndexChanged
         Dim ctyp As Integer = 0
         Dim crec As Integer = 0
         Dim mSel As Integer
@@ -683,7 +683,7 @@ Public Class Form1
     ''' <summary>
     ''' Setting textedit to True turns this off. The selected source and code become the filter.
     ''' </summary>
-    Private Sub ChkListBox2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox2.DoubleClick
+    Private Sub ListBox2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox2.DoubleClick
         If textedit = True Or ListBox2.SelectedIndex < 0 Then Exit Sub
         CBox2.Text = ListBox.Items(ListBox.SelectedIndex)
         SelTXT.Text = ListBox2.Items(ListBox2.SelectedIndex)
@@ -748,7 +748,7 @@ Public Class Form1
 
     ''' <summary>
     ''' All and the single-type boxes exclude each other. Checking All clears the rest, and checking
-    ''' any single type clears All in aokCB_Click.
+    ''' any single type clears All in typeCB_Click.
     ''' </summary>
     Private Sub allCB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles allCB.Click
         If allCB.Checked = True Then
@@ -760,7 +760,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub aokCB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles afailCB.Click, aokCB.Click, errCB.Click, infoCB.Click, warnCB.Click
+    Private Sub typeCB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles afailCB.Click, aokCB.Click, errCB.Click, infoCB.Click, warnCB.Click
         Dim cb_ctrl As CheckBox = CType(sender, CheckBox)
         If cb_ctrl.Checked = True Then
             allCB.Checked = False
@@ -781,7 +781,7 @@ Public Class Form1
         currentappldir = CurDir()
     End Sub
 
-    Private Sub AscendRB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AscendRB.Click, DescendRB.Click
+    Private Sub SortOrderRB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AscendRB.Click, DescendRB.Click
         Me.Cursor = Cursors.WaitCursor
         EvtList.Caption = "Event Log Items= " & EvtList.ListCount & "   ...Now Sorting"
         ResultList.Caption = "Event Log Items= " & ResultList.ListCount & "   ...Now Sorting"
