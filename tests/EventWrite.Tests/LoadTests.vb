@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>Jobs 2 and 3: both loads stop at the refused licence and list nothing.</summary>
+''' <summary>Both loads stop at the refused licence and list nothing.</summary>
 Public Class LoadTests
     Const Prompt = "EventLog EZ-Viewer V1.0  ACTIVATION REQUIRED!"
 

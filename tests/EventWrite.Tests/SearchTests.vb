@@ -1,4 +1,4 @@
-''' <summary>Jobs 5 to 11, behind the licence check, on rows listed as a load lists them.</summary>
+''' <summary>Searches, summary, double-clicks, sorting and closing, behind the licence check, on rows listed as a load lists them.</summary>
 Public Class SearchTests
     <Fact>
     Public Sub ChoosingASourceListsItsRowsWithTheirColours()

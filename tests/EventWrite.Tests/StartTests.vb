@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 and 4: the window as the program starts it, and its type filter boxes.</summary>
+''' <summary>The window as the program starts it, and its type filter boxes.</summary>
 Public Class StartTests
     <Fact>
     Public Sub OpensWithThreeTabsAndRunsTheLicenceCheckOnceActivated()

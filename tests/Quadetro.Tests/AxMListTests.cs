@@ -7,7 +7,7 @@ using static Quadetro.Tests.Hosting;
 
 namespace Quadetro.Tests
 {
-	/// <summary>Jobs 12 to 19: the wrapper with its control, hosted on a form.</summary>
+	/// <summary>The wrapper with its control, hosted on a form.</summary>
 	public class AxMListTests
 	{
 		[Fact]

@@ -8,7 +8,7 @@ using static Quadetro.Tests.Hosting;
 
 namespace Quadetro.Tests
 {
-	/// <summary>Jobs 20 to 22: the type library's event provider, caption painter and columns.</summary>
+	/// <summary>The type library's event provider, caption painter and columns.</summary>
 	public class InteropTests
 	{
 		static object ConnectionPoint(_EMListCtl_EventProvider p)
